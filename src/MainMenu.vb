@@ -8,7 +8,7 @@ Imports System.Text.RegularExpressions
 
 Public Class MainMenu
     'NTP取得先（国立情報通信研究所）
-    Const NTPserverURL As String = "https://ntp-a1.nict.go.jp/cgi-bin/ntp"
+    ReadOnly NTPserverURL As String = My.Settings.NTPserverURL
 
     'ネット時刻取得
     Public Sub GetNTP()

@@ -43,6 +43,15 @@ Namespace My
                 Return defaultInstance
             End Get
         End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(), _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(), _
+         Global.System.Configuration.DefaultSettingValueAttribute("https://ntp-a1.nict.go.jp/cgi-bin/ntp")> _
+        Public ReadOnly Property NTPserverURL() As String
+            Get
+                Return CType(Me("NTPserverURL"), String)
+            End Get
+        End Property
     End Class
 End Namespace
 
