@@ -9,9 +9,9 @@ Public Class Get_WL
     Const cdoSmtpServer As String = "http://schemas.microsoft.com/cdo/configuration/smtpserver"
     Const cdoSmtpServerPort As String = "http://schemas.microsoft.com/cdo/configuration/smtpserverport"
 
-    '観測場所のURLと設定水位
+    '観測場所のURLと設定水位（Decimal: 小数点以下2位の水位をそのまま比べる）
     Dim Station_URL As String
-    Dim H_WL As Double
+    Dim H_WL As Decimal
 
     Private Sub Get_WL_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Using con As New OleDbConnection, cmd1 As OleDbCommand = con.CreateCommand, cmd2 As OleDbCommand = con.CreateCommand, cmd3 As OleDbCommand = con.CreateCommand
@@ -51,7 +51,7 @@ Public Class Get_WL
             Exit Sub
         End If
         Dim O_Time As String = mc(mc.Count - 1).Groups(1).Value
-        Dim WL As Double = mc(mc.Count - 1).Groups(2).Value
+        Dim WL As Decimal = mc(mc.Count - 1).Groups(2).Value
 
         Using con As New OleDbConnection, cmd As OleDbCommand = con.CreateCommand
             con.ConnectionString = "provider=microsoft.jet.oledb.4.0;data source=" & DB_Path & ";User Id=Admin;Jet OLEDB:Database Password=YOUR_DB_PASSWORD"
@@ -71,7 +71,7 @@ Public Class Get_WL
         End If
     End Sub
 
-    Private Sub Send_Mail(ByVal O_Time As String, ByVal WL As Double)
+    Private Sub Send_Mail(ByVal O_Time As String, ByVal WL As Decimal)
         Using con As New OleDbConnection, cmd1 As OleDbCommand = con.CreateCommand, cmd2 As OleDbCommand = con.CreateCommand, cmd3 As OleDbCommand = con.CreateCommand
             con.ConnectionString = "provider=microsoft.jet.oledb.4.0;data source=" & DB_Path & ";User Id=Admin;Jet OLEDB:Database Password=YOUR_DB_PASSWORD"
             cmd1.CommandText = "SELECT URL FROM WebURL WHERE ID=2"
