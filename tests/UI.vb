@@ -36,7 +36,7 @@ Public Class UI
             End Sub)
         thread.SetApartmentState(ApartmentState.STA)
         thread.Start()
-        thread.Join()
+        If Not thread.Join(60000) Then Throw New TimeoutException("The forms did not return within a minute.")
         If failure IsNot Nothing Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(failure).Throw()
     End Sub
 
