@@ -30,6 +30,7 @@ Public Class F_MA
                 End Using
                 ' The form is disposed only after a successful insert, so a rejected address keeps
                 ' it open.
+                Me.Close()
                 Me.Dispose()
             Else
                 MsgBox("正しいメールアドレスですか？")

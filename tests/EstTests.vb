@@ -54,6 +54,7 @@ Public Class EstTests
                         ma.Button1.PerformClick()
                     End Sub)
                 est.Button4.PerformClick()
+                Assert.True(est.Enabled)
                 Assert.Equal("tanaka@example.com", est.DataGridView1.Rows.Cast(Of DataGridViewRow)().Single().Cells("Mail_Address").Value)
                 Assert.Equal(True, Db.Query("SELECT Effect FROM MailA WHERE S_Name=?", "田中"))
             End Sub)
