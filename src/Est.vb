@@ -153,6 +153,10 @@ Public Class Est
             Dim stream As System.IO.Stream = res.GetResponseStream()
             Dim sr As System.IO.StreamReader = New System.IO.StreamReader(stream, enc)
             Dim html As String = sr.ReadToEnd()
+            ' Closing the reader closes the stream. The response is closed too, so its connection
+            ' is free for the next edit of the URL.
+            sr.Close()
+            res.Close()
             ' Captures what sits between "テレメータ水位(" and the last ")" on that line. "テレメータ水位(Abc)"
             ' gives "Abc", which Button3 saves as 観測場所.
             Dim str As String = "(?<=テレメータ水位\()(.*)(?=\))"
@@ -218,6 +222,8 @@ Public Class Est
     Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
         ' F_MA is modal. The grid is reloaded after it closes to show the new rows.
         F_MA.ShowDialog()
+        ' The reload would discard unsaved grid edits, so they are saved first.
+        If CellValChange Then Button9_Click(Nothing, Nothing)
         DGV_Show()
     End Sub
 
@@ -293,10 +299,13 @@ Public Class Est
     End Sub
 
     ''' <summary>
-    ''' A new menu is built and assigned each time. The second item has no Click handler, so it only
-    ''' closes the menu.
+    ''' A new menu is built each time and handed to the grid, which shows it at the pointer. The
+    ''' second item has no Click handler, so it only closes the menu.
     ''' </summary>
     Private Sub DataGridView1_CellContextMenuStripNeeded(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellContextMenuStripNeededEventArgs) Handles DataGridView1.CellContextMenuStripNeeded
+
+        ' A header cell has no row to delete.
+        If e.RowIndex < 0 Then Exit Sub
 
         Dim conMenu As New ContextMenuStrip()
         Dim menuRemove As New ToolStripMenuItem()
@@ -308,23 +317,26 @@ Public Class Est
         conMenu.Items.Add(menuFilename)
         conMenu.Items.Add(menuRemove)
 
+        ' 削除 keeps the clicked row's ID. Cells(0) is the hidden ID column, so ID must stay the
+        ' first column of MailA.
+        menuFilename.Tag = DataGridView1.Rows(e.RowIndex).Cells(0).Value
         AddHandler menuFilename.Click, AddressOf MenuDelete_Click
 
-        DataGridView1.ContextMenuStrip = conMenu
-
-        conMenu.Show()
+        e.ContextMenuStrip = conMenu
     End Sub
     Private Sub MenuDelete_Click(ByVal sender As Object, ByVal e As EventArgs)
 
         Dim lResalt As DialogResult
         lResalt = MessageBox.Show("消します", "", MessageBoxButtons.YesNo, MessageBoxIcon.Information, MessageBoxDefaultButton.Button2)
         If lResalt = Windows.Forms.DialogResult.Yes Then
+            ' The reload below would discard unsaved grid edits, so they are saved first, before
+            ' their row can be gone.
+            If CellValChange Then Button9_Click(Nothing, Nothing)
             Using con As New OleDbConnection, cmd As OleDbCommand = con.CreateCommand
                 con.ConnectionString = "provider=microsoft.jet.oledb.4.0;data source=" & DB_Path & ";User Id=Admin;Jet OLEDB:Database Password=DB_PASSWORD"
                 cmd.CommandText = "DELETE FROM MailA WHERE ID =?"
-                ' Cells(0) is the hidden ID column, so ID must stay the first column of MailA. The
-                ' row is CurrentRow, which a right-click does not move, not the clicked row.
-                cmd.Parameters.AddWithValue("@ID", DataGridView1.CurrentRow.Cells(0).Value)
+                ' The ID of the right-clicked row, which a right-click does not make current.
+                cmd.Parameters.AddWithValue("@ID", DirectCast(sender, ToolStripMenuItem).Tag)
                 con.Open()
                 cmd.ExecuteNonQuery()
                 ' Reloads so the grid no longer shows the deleted row.

@@ -23,6 +23,8 @@ Public Class MainMenu
 
         _sr = New StreamReader(_stmRes, _enc)
         _resstr = _sr.ReadToEnd()
+        _sr.Close()
+        _wres.Close()
 
         ' Only the first decimal number in the response is used as the seconds value. With no
         ' match, the title is left unchanged.

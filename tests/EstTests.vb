@@ -17,7 +17,10 @@ Public Class EstTests
         UI.Run(
             Sub()
                 Dim est = Shown(False, Function(f) f.RadioButton1)
-                est.TextBox1.Text = StandIns.Web & "nrpc0305gDisp.do" & StationForm
+                ' Each edit of the URL reads the page again; a connection left open makes the third wait.
+                For Each office In {"0003", "0002", "0001"}
+                    est.TextBox1.Text = StandIns.Web & "nrpc0305gDisp.do" & StationForm.Replace("0001", office)
+                Next
                 Assert.Equal("サンプル観測所", est.Label1.Text)
                 UI.Press("Yes")
                 est.Button3.PerformClick()
@@ -95,20 +98,24 @@ Public Class EstTests
     End Sub
 
     <Fact>
-    Public Sub RightClick削除_Yes_DeletesTheCurrentRow()
+    Public Sub RightClick削除_Yes_DeletesTheClickedRow_AndKeepsUnsavedEdits()
         UI.Run(
             Sub()
                 Dim est = Shown(True, Function(f) f.RadioButton2)
                 Dim grid = est.DataGridView1
-                grid.CurrentCell = grid.Rows(1).Cells("S_Name")
-                ' The event a right-click on a cell raises; Mono's grid never raises it itself.
+                grid.CurrentCell = grid.Rows(0).Cells("Effect")
+                grid.CurrentCell.Value = False
+                grid.CurrentCell = grid.Rows(2).Cells("S_Name")
+                ' The event a right-click on a cell of the second row raises; Mono's grid never raises it itself.
+                Dim rightClick As New DataGridViewCellContextMenuStripNeededEventArgs(1, 1)
                 GetType(DataGridView).GetMethod("OnCellContextMenuStripNeeded", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance) _
-                    .Invoke(grid, {New DataGridViewCellContextMenuStripNeededEventArgs(1, 1)})
+                    .Invoke(grid, {rightClick})
                 UI.Press("Yes")
-                grid.ContextMenuStrip.Items.Cast(Of ToolStripItem)().Single(Function(item) item.Text = "削除").PerformClick()
+                rightClick.ContextMenuStrip.Items.Cast(Of ToolStripItem)().Single(Function(item) item.Text = "削除").PerformClick()
                 Assert.Equal({"消します", "更新しました"}, UI.Messages)
                 Assert.Equal(2L, Db.Query("SELECT COUNT(*) FROM MailA"))
                 Assert.Equal(0L, Db.Query("SELECT COUNT(*) FROM MailA WHERE Mail_Address=?", "suzuki@example.com"))
+                Assert.Equal(False, Db.Query("SELECT Effect FROM MailA WHERE Mail_Address=?", "yamada@example.com"))
                 Assert.Equal(2, grid.Rows.Count)
             End Sub)
     End Sub
