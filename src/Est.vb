@@ -308,19 +308,19 @@ Public Class Est
         If e.RowIndex < 0 Then Exit Sub
 
         Dim conMenu As New ContextMenuStrip()
-        Dim menuRemove As New ToolStripMenuItem()
-        Dim menuFilename As New ToolStripMenuItem()
+        Dim menuClose As New ToolStripMenuItem()
+        Dim menuDelete As New ToolStripMenuItem()
 
-        menuFilename.Text = "削除"
-        menuRemove.Text = "終了"
+        menuDelete.Text = "削除"
+        menuClose.Text = "終了"
 
-        conMenu.Items.Add(menuFilename)
-        conMenu.Items.Add(menuRemove)
+        conMenu.Items.Add(menuDelete)
+        conMenu.Items.Add(menuClose)
 
         ' 削除 keeps the clicked row's ID. Cells(0) is the hidden ID column, so ID must stay the
         ' first column of MailA.
-        menuFilename.Tag = DataGridView1.Rows(e.RowIndex).Cells(0).Value
-        AddHandler menuFilename.Click, AddressOf MenuDelete_Click
+        menuDelete.Tag = DataGridView1.Rows(e.RowIndex).Cells(0).Value
+        AddHandler menuDelete.Click, AddressOf MenuDelete_Click
 
         e.ContextMenuStrip = conMenu
     End Sub
