@@ -26,7 +26,7 @@ Public Class F_Data
             End Using
         End Using
     End Sub
-    Private Sub Form5_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub F_Data_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Call DGV_Show()
     End Sub
 
